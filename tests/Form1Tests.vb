@@ -60,4 +60,23 @@ Public Class Form1Tests
         Assert.False(File.Exists(Path.Combine(root, "ko-KR", "MabinogiHeroesEndingFlash.exe")))
         Assert.False(File.Exists(Path.Combine(root, "test", "MabinogiHeroesEndingFlash.exe")))
     End Sub
+
+    <Fact>
+    Public Sub SearchOpensTheTitledSearchWindowAndTheNextSearchReplacesIt()
+        Dim form = OpenForm1(Nothing, Nothing)
+        Dim first = Search(form, "한글.", """XE 서버""에서 캐릭터 ""한글""을(를) 검색한 결과입니다.", 2, "%uD55C%uAE00")
+        Search(form, "한글,", """테스트 서버""에서 캐릭터 ""한글""을(를) 검색한 결과입니다.", 3, "%uD55C%uAE00")
+        Assert.True(first.IsDisposed)
+        Search(form, "ab한", """프리미어 서버""에서 캐릭터 ""ab한""을(를) 검색한 결과입니다.", 1, "ab%uD55C")
+    End Sub
+
+    Private Function Search(ByVal form As Screen.Form1, ByVal name As String, ByVal title As String, ByVal server As Integer, ByVal escaped As String) As Screen.Internet_Search
+        Control(form, "Char_Name").Text = name
+        DirectCast(Control(form, "Search_Button"), Button).PerformClick()
+        Dim window = Application.OpenForms.OfType(Of Screen.Internet_Search)().Single()
+        Assert.Equal(title, window.Text)
+        Assert.Equal(server, window.SeverBo)
+        Assert.Equal(escaped, window.Chars_Name)
+        Return window
+    End Function
 End Class

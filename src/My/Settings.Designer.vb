@@ -17,6 +17,18 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        '''<summary>
+        '''  The character search page; {0} is the server (1 premier, 2 XE, 3 test), {1} the escaped name.
+        '''</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost/search?server={0}&name={1}")>  _
+        Public ReadOnly Property SearchAddress() As String
+            Get
+                Return CType(Me("SearchAddress"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
