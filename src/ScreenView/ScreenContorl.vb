@@ -175,7 +175,7 @@ Public Class ScreenContorl
         StrComboxCheck = ""
 
         If Me.SouceType = "F" Then
-            StrComboxCheck = Me.FlareC.FlarePower()
+            StrComboxCheck = Me.FlareC.ToString()
         End If
 
         If Me.SouceType = "P" Then
@@ -244,14 +244,14 @@ Public Class ScreenContorl
         If Me.SouceType = "A" Then
             ' Area input leaves out building and terrain answers and uses the wind-direction
             ' search answers instead.
-            StrInputArea = Me.StrTitle & AreaC.AreaInput() & Me.DispCoe & vbCrLf & Me.StrWindSearch & PubOptionC.StrMeteorology() & PubOptionC.StrAutomatedDistances() & PubOptionC.StrDiscrDistance & "N"
+            StrInputArea = Me.StrTitle & AreaC.ToString() & Me.DispCoe & vbCrLf & Me.StrWindSearch & PubOptionC.StrMeteorology() & PubOptionC.StrAutomatedDistances() & PubOptionC.StrDiscrDistance & "N"
             StrInput1 = StrInputArea
         End If
 
         If Me.SouceType = "V" Then
             ' Unlike the default and area texts, volume input ends with a line break after the
             ' closing "N".
-            StrInput1 = Me.StrTitle & VolumeC.VolumeInput() & Me.DispCoe & vbCrLf & Me.PubOptionC.SimpleTerrain & vbCrLf & PubOptionC.StrMeteorology & PubOptionC.StrAutomatedDistances & PubOptionC.StrDiscrDistance & "N" & vbCrLf
+            StrInput1 = Me.StrTitle & VolumeC.OutputInpuitFilePram() & Me.DispCoe & vbCrLf & Me.PubOptionC.SimpleTerrain & vbCrLf & PubOptionC.StrMeteorology & PubOptionC.StrAutomatedDistances & PubOptionC.StrDiscrDistance & "N" & vbCrLf
         End If
 
     End Function
