@@ -17,7 +17,7 @@ Public Module Clients
     End Function
 
     ''' <summary>
-    ''' A client folder holding the files Form1 checks for, or Nothing for no client.
+    ''' Lays out a client in dir holding the files Form1 checks for; a Nothing config lays out none.
     ''' </summary>
     Public Function MakeClient(ByVal dir As String, ByVal config As String) As String
         If config Is Nothing Then Return dir
