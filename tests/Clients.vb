@@ -44,6 +44,19 @@ Public Module Clients
         Return form
     End Function
 
+    ''' <summary>
+    ''' Runs the action with the thread's regional settings set to the named culture.
+    ''' </summary>
+    Public Sub WithCulture(ByVal name As String, ByVal action As Action)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(name)
+        Try
+            action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     Public Function Control(ByVal form As Form, ByVal name As String) As Control
         Return form.Controls(name)
     End Function

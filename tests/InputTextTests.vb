@@ -11,6 +11,19 @@ Public Class InputTextTests
             "Example", "P", "20", "100", "2", "20", "373", "293", "0", "U", "N", "N", "N", "1", "Y", "10 25000", "N", "N")
     End Sub
 
+    <Fact>
+    Public Sub NumbersKeepADecimalPointUnderACommaCulture()
+        Dim screen As New ScreenContorl
+        screen.PointC.StaInDiam = 2.5
+        With screen.PubOptionC
+            .MeteOption = 3
+            .WindSpeed = 4.5
+            .MinDistance = 10.5
+        End With
+        WithCulture("de-DE", Sub() AssertLines(screen.StrInput1(),
+            "Example", "P", "20", "100", "2.5", "20", "373", "293", "0", "U", "N", "N", "N", "3", "1", "4.5", "Y", "10.5 25000", "N", "N"))
+    End Sub
+
     <Theory>
     <InlineData(1, 1, "10", "20")>
     <InlineData(2, 0, "36", "VM=20")>

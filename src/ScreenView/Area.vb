@@ -97,20 +97,18 @@ Public Class Area
         ' Option 1 spreads the rate over the rectangle. With the defaults this gives 1 / (100 *
         ' 200) = 0.00005.
         If Me.ComboxUnitOption = 1 Then
-            ' & converts each Double with the current culture, so the decimal separator follows
-            ' the machine settings.
-            s = Me.EmissRate / (Me.SRectLeng * Me.LRectLeng) & vbCrLf & Me.SReleHigh & vbCrLf & Me.LRectLeng & vbCrLf & Me.SRectLeng & vbCrLf & Me.RecepHigh & vbCrLf
+            s = (Me.EmissRate / (Me.SRectLeng * Me.LRectLeng)).ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.SReleHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.LRectLeng.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.SRectLeng.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
 
         ElseIf Me.ComboxUnitOption = 2 Then
             ' Option 2 also divides by 3.6, giving 1 / (100 * 200 * 3.6) ≈ 0.0000139. Double
             ' division does not throw: a zero side gives Infinity, or NaN when the rate is also
             ' zero.
-            s = Me.EmissRate / (Me.SRectLeng * Me.LRectLeng * 3.6) & vbCrLf & Me.SReleHigh & vbCrLf & Me.LRectLeng & vbCrLf & Me.SRectLeng & vbCrLf & Me.RecepHigh & vbCrLf
+            s = (Me.EmissRate / (Me.SRectLeng * Me.LRectLeng * 3.6)).ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.SReleHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.LRectLeng.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.SRectLeng.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
 
 
         Else
             ' Every other option value, including 0, writes the rate as entered.
-            s = Me.EmissRate & vbCrLf & Me.SReleHigh & vbCrLf & Me.LRectLeng & vbCrLf & Me.SRectLeng & vbCrLf & Me.RecepHigh & vbCrLf
+            s = Me.EmissRate.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.SReleHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.LRectLeng.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.SRectLeng.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
 
         End If
         Return s

@@ -1,7 +1,7 @@
 Namespace ScreenView
 ''' <summary>
 ''' Flare inputs. ToString writes rate, Flarehigh, HeatRele and RecepHigh, each followed by CRLF,
-''' with numbers formatted in the current culture.
+''' with numbers formatted in the invariant culture.
 ''' </summary>
 <Serializable()> _
 Public Class Flare
@@ -65,9 +65,9 @@ Public Class Flare
         ' Only option 1 converts, so the default 20 becomes 20 / 3.6 ≈ 5.556. Every other value,
         ' including 2 (which Area treats differently), writes the rate as entered.
         If Me.ComboxUnitOption = 1 Then
-            s = Me.EmissRate / 3.6 & vbCrLf & Me.Flarehigh & vbCrLf & Me.HeatRele & vbCrLf & Me.RecepHigh & vbCrLf
+            s = (Me.EmissRate / 3.6).ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.Flarehigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.HeatRele.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
         Else
-            s = Me.EmissRate & vbCrLf & Me.Flarehigh & vbCrLf & Me.HeatRele & vbCrLf & Me.RecepHigh & vbCrLf
+            s = Me.EmissRate.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.Flarehigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.HeatRele.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
         End If
         Return s
     End Function

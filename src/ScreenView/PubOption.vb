@@ -202,15 +202,13 @@ Public Class PubOption
     Public Function StrMeteorology()
         Dim strMet As String = ""
         If Me.MeteOption = 1 Then
-            ' VB concatenation formats numbers with the current culture, so a decimal wind speed
-            ' may be written with a comma.
             strMet += Me.MeteOption & vbCrLf
         End If
         If Me.MeteOption = 2 Then
             strMet += Me.MeteOption & vbCrLf & Me.StabClass & vbCrLf
         End If
         If Me.MeteOption = 3 Then
-            strMet += Me.MeteOption & vbCrLf & Me.StabClass & vbCrLf & Me.WindSpeed & vbCrLf
+            strMet += Me.MeteOption & vbCrLf & Me.StabClass & vbCrLf & Me.WindSpeed.ToString(CultureInfo.InvariantCulture) & vbCrLf
         End If
         Return strMet
     End Function
@@ -234,7 +232,7 @@ Public Class PubOption
             ' element throws.
             For i As Integer = 0 To Me.ArryComTerrain.Length - 1
 
-                strCT += Me.ArryComTerrain(i).TerrAbove & " " & Me.ArryComTerrain(i).Dissource & vbCrLf
+                strCT += Me.ArryComTerrain(i).TerrAbove.ToString(CultureInfo.InvariantCulture) & " " & Me.ArryComTerrain(i).Dissource.ToString(CultureInfo.InvariantCulture) & vbCrLf
 
             Next
 
@@ -292,12 +290,12 @@ Public Class PubOption
             ' The "Y"/"N" tests are case sensitive. A SimpleTerrain value other than exactly "Y"
             ' or "N" makes this return an empty string even though AutoDistance is "Y".
             If Me.SimpleTerrain = "N" Then
-                strAD += Me.AutoDistance & vbCrLf & Me.MinDistance & " " & Me.MaxDistance & vbCrLf
+                strAD += Me.AutoDistance & vbCrLf & Me.MinDistance.ToString(CultureInfo.InvariantCulture) & " " & Me.MaxDistance.ToString(CultureInfo.InvariantCulture) & vbCrLf
             End If
             If Me.SimpleTerrain = "Y" Then
                 For i As Integer = 0 To Me.ArryAutoMated.Length - 1
-                    strAD += Me.AutoDistance & vbCrLf & Me.ArryAutoMated(i).Terrainhigh & vbCrLf & Me.ArryAutoMated(i).MinDistnace _
-                           & " " & Me.ArryAutoMated(i).MaxDistance & vbCrLf
+                    strAD += Me.AutoDistance & vbCrLf & Me.ArryAutoMated(i).Terrainhigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.ArryAutoMated(i).MinDistnace.ToString(CultureInfo.InvariantCulture) _
+                           & " " & Me.ArryAutoMated(i).MaxDistance.ToString(CultureInfo.InvariantCulture) & vbCrLf
                 Next
                 strAD += "N" & vbCrLf
             End If
@@ -378,7 +376,7 @@ Public Class PubOption
                 ' Each flagpole height goes on its own line, and "0.0" ends the list. The defaults
                 ' give "Y", "50", "100", "0.0".
                 For i As Integer = 0 To Me.ArryDisfrom.Length - 1
-                    DistDiscr += Me.ArryDisfrom(i) & vbCrLf
+                    DistDiscr += Me.ArryDisfrom(i).ToString(CultureInfo.InvariantCulture) & vbCrLf
                 Next
                 DistDiscr += "0.0" & vbCrLf
 
@@ -389,8 +387,8 @@ Public Class PubOption
                 For i As Integer = 0 To Me.ArryDiscr.Length - 1
                     ' Each row is "Y", then height, then distance, then the "0.0" end marker. A
                     ' final "N" ends the rows.
-                    DistDiscr += "Y" & vbCrLf & Me.ArryDiscr(i).Terrainhigh & vbCrLf & _
-                                 Me.ArryDiscr(i).Dissource & vbCrLf & "0.0" & vbCrLf
+                    DistDiscr += "Y" & vbCrLf & Me.ArryDiscr(i).Terrainhigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & _
+                                 Me.ArryDiscr(i).Dissource.ToString(CultureInfo.InvariantCulture) & vbCrLf & "0.0" & vbCrLf
                 Next
 
                 DistDiscr += "N" & vbCrLf
@@ -452,7 +450,7 @@ Public Class PubOption
     Public Function BuildWash()
         Dim str As String = ""
         If Me.BuilDown = "Y" Then
-            str = Me.BuilHigh & vbCrLf & Me.MinBuild & vbCrLf & Me.MaxBuild & vbCrLf
+            str = Me.BuilHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.MinBuild.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.MaxBuild.ToString(CultureInfo.InvariantCulture) & vbCrLf
         End If
 
         Return str
@@ -463,7 +461,7 @@ Public Class PubOption
         ' Both flags must be exactly "Y". "And" evaluates both tests, which is harmless here
         ' because they are plain string comparisons.
         If Me.BuilDown = "Y" And Me.Algorithm = "Y" Then
-            str = Me.Algorithm & vbCrLf & Me.Algorithm_A & vbCrLf & Me.Algorithm_B & vbCrLf
+            str = Me.Algorithm & vbCrLf & Me.Algorithm_A.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.Algorithm_B.ToString(CultureInfo.InvariantCulture) & vbCrLf
         End If
         Return str
     End Function
@@ -561,7 +559,7 @@ Public Class PubOption
             If Me.FumCalcu = "Y" Then
                 str += Me.Shoreline & vbCrLf
                 If Me.Shoreline = "Y" Then
-                    str += Me.ShortShore.ToString & vbCrLf
+                    str += Me.ShortShore.ToString(CultureInfo.InvariantCulture) & vbCrLf
 
                 End If
             End If

@@ -184,19 +184,19 @@ Public Class ScreenContorl
                 ' Unit option 1 divides the emission rate by 3.6, so 36 becomes 10. The seven
                 ' values always come in the same order, one per line.
                 If Me.PointC.ComboxUnitOption = 1 Then
-                    StrComboxCheck = PointC.EmissRate / 3.6 & vbCrLf & Me.PointC.StackHigh & vbCrLf & Me.PointC.StaInDiam & vbCrLf & Me.PointC.GasExit & vbCrLf & Me.PointC.GasTemp & vbCrLf & Me.PointC.AirTemp & vbCrLf & Me.PointC.RecepHigh & vbCrLf
+                    StrComboxCheck = (PointC.EmissRate / 3.6).ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StackHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StaInDiam.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.GasExit.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.GasTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.AirTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
 
                 Else
-                    StrComboxCheck = PointC.EmissRate & vbCrLf & Me.PointC.StackHigh & vbCrLf & Me.PointC.StaInDiam & vbCrLf & Me.PointC.GasExit & vbCrLf & Me.PointC.GasTemp & vbCrLf & Me.PointC.AirTemp & vbCrLf & Me.PointC.RecepHigh & vbCrLf
+                    StrComboxCheck = PointC.EmissRate.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StackHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StaInDiam.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.GasExit.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.GasTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.AirTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
                 End If
 
             End If
             If Me.ComboxCheck = 2 Then
                 If Me.PointC.ComboxUnitOption = 1 Then
                     ' ComboxCheck 2 differs from 1 only by the "VM=" prefix on the exit value.
-                    StrComboxCheck = PointC.EmissRate / 3.6 & vbCrLf & Me.PointC.StackHigh & vbCrLf & Me.PointC.StaInDiam & vbCrLf & "VM=" & Me.PointC.GasExit & vbCrLf & Me.PointC.GasTemp & vbCrLf & Me.PointC.AirTemp & vbCrLf & Me.PointC.RecepHigh & vbCrLf
+                    StrComboxCheck = (PointC.EmissRate / 3.6).ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StackHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StaInDiam.ToString(CultureInfo.InvariantCulture) & vbCrLf & "VM=" & Me.PointC.GasExit.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.GasTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.AirTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
                 Else
-                    StrComboxCheck = PointC.EmissRate & vbCrLf & Me.PointC.StackHigh & vbCrLf & Me.PointC.StaInDiam & vbCrLf & "VM=" & Me.PointC.GasExit & vbCrLf & Me.PointC.GasTemp & vbCrLf & Me.PointC.AirTemp & vbCrLf & Me.PointC.RecepHigh & vbCrLf
+                    StrComboxCheck = PointC.EmissRate.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StackHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.StaInDiam.ToString(CultureInfo.InvariantCulture) & vbCrLf & "VM=" & Me.PointC.GasExit.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.GasTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.AirTemp.ToString(CultureInfo.InvariantCulture) & vbCrLf & Me.PointC.RecepHigh.ToString(CultureInfo.InvariantCulture) & vbCrLf
                 End If
             End If
         End If
@@ -272,7 +272,7 @@ Public Class ScreenContorl
 
         If Me.PubOptionC.AmemhighCheck = "N" Then
             ' The anemometer height is written only when AmemhighCheck is "N".
-            StrTitle = StrTitle & " " & Me.PubOptionC.Anemheigh
+            StrTitle = StrTitle & " " & Me.PubOptionC.Anemheigh.ToString(CultureInfo.InvariantCulture)
         End If
 
         If Me.PubOptionC.ComTerrain <> "Y" Then
@@ -297,7 +297,7 @@ Public Class ScreenContorl
         ' an empty string.
         If AreaC.WindSearch = "N" Then
 
-            StrWindSearch = AreaC.WindSearch & vbCrLf & AreaC.WindRelat & vbCrLf
+            StrWindSearch = AreaC.WindSearch & vbCrLf & AreaC.WindRelat.ToString(CultureInfo.InvariantCulture) & vbCrLf
         End If
         If AreaC.WindSearch = "Y" Then
             StrWindSearch = AreaC.WindSearch & vbCrLf

@@ -140,43 +140,46 @@ Namespace ScreenView
          My.Application.Info.DirectoryPath + "\Models\SCREEN.OUT") Then
             'Open the file For input.
             FileOpen(1, filename, OpenMode.Input)
-            While (Not EOF(1))
-                objFile = LineInput(1)
-                ' The header must match the whole line exactly, leading space included.
-                If objFile = resultString Then
-                    CompareValue = True
-                Else
-                    ' Free counts lines since the header and keeps growing through the data rows,
-                    ' but EndSearch stays set until a short line clears it.
-                    If CompareValue = True Then Free = Free + 1
-                    If Free = 8 Then
-                        EndSearch = True
-                    End If
+            Try
+                While (Not EOF(1))
+                    objFile = LineInput(1)
+                    ' The header must match the whole line exactly, leading space included.
+                    If objFile = resultString Then
+                        CompareValue = True
+                    Else
+                        ' Free counts lines since the header and keeps growing through the data rows,
+                        ' but EndSearch stays set until a short line clears it.
+                        If CompareValue = True Then Free = Free + 1
+                        If Free = 8 Then
+                            EndSearch = True
+                        End If
 
-                    If EndSearch = True Then
-                        If objFile.Length > 2 Then
-                            ' Grows the array one slot per row. m restarts at 0 on each call, so
-                            ' the first row found cuts the array back to the rows of this read.
-                            ReDim Preserve Me.m_PrintOutResultAuto(m)
-                            Me.m_PrintOutResultAuto(m) = New PrintResultAutoDist
-                            ' Field 2 is taken as the concentration and field 1 as the distance.
-                            Me.m_PrintOutResultAuto(m).AutoConc = StringHandle.GetString(objFile, 2)
-                            Me.m_PrintOutResultAuto(m).AutoConc = Math.Round(Me.m_PrintOutResultAuto(m).AutoConc / m_StaticDouble, 7)
+                        If EndSearch = True Then
+                            If objFile.Length > 2 Then
+                                ' Grows the array one slot per row. m restarts at 0 on each call, so
+                                ' the first row found cuts the array back to the rows of this read.
+                                ReDim Preserve Me.m_PrintOutResultAuto(m)
+                                Me.m_PrintOutResultAuto(m) = New PrintResultAutoDist
+                                ' Field 2 is taken as the concentration and field 1 as the distance.
+                                Me.m_PrintOutResultAuto(m).AutoConc = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
+                                Me.m_PrintOutResultAuto(m).AutoConc = Math.Round(Me.m_PrintOutResultAuto(m).AutoConc / m_StaticDouble, 7)
 
-                            Me.m_PrintOutResultAuto(m).AutoDist = StringHandle.GetString(objFile, 1)
-                            m = m + 1
-                            Presult1 = True
-                        Else
-                            ' A blank or near-blank line ends the table; clearing all three states
-                            ' makes the loop wait for the next header.
-                            EndSearch = False
-                            CompareValue = False
-                            Free = 0
+                                Me.m_PrintOutResultAuto(m).AutoDist = Convert.ToDouble(StringHandle.GetString(objFile, 1), CultureInfo.InvariantCulture)
+                                m = m + 1
+                                Presult1 = True
+                            Else
+                                ' A blank or near-blank line ends the table; clearing all three states
+                                ' makes the loop wait for the next header.
+                                EndSearch = False
+                                CompareValue = False
+                                Free = 0
+                            End If
                         End If
                     End If
-                End If
-            End While
-            FileClose(1)
+                End While
+            Finally
+                FileClose(1)
+            End Try
         End If
 
     End Sub
@@ -203,35 +206,38 @@ Namespace ScreenView
          My.Application.Info.DirectoryPath + "\Models\SCREEN.OUT") Then
             'Open the file For input.
             FileOpen(1, filename, OpenMode.Input)
-            While (Not EOF(1))
-                objFile = LineInput(1)
-                If objFile = resultString Then
-                    CompareValue = True
-                Else
-                    If CompareValue = True Then Free = Free + 1
-                    If Free = 8 Then
-                        EndSearch = True
-                    End If
+            Try
+                While (Not EOF(1))
+                    objFile = LineInput(1)
+                    If objFile = resultString Then
+                        CompareValue = True
+                    Else
+                        If CompareValue = True Then Free = Free + 1
+                        If Free = 8 Then
+                            EndSearch = True
+                        End If
 
-                    If EndSearch = True Then
-                        If objFile.Length > 2 Then
-                            ReDim Preserve Me.m_PrintOutResultDicrete(m)
-                            Me.m_PrintOutResultDicrete(m) = New PrintResultDiscrete
-                            Me.m_PrintOutResultDicrete(m).DiscreteConc = StringHandle.GetString(objFile, 2)
-                            Me.m_PrintOutResultDicrete(m).DiscreteConc = Math.Round(Me.m_PrintOutResultDicrete(m).DiscreteConc / m_StaticDouble, 7)
+                        If EndSearch = True Then
+                            If objFile.Length > 2 Then
+                                ReDim Preserve Me.m_PrintOutResultDicrete(m)
+                                Me.m_PrintOutResultDicrete(m) = New PrintResultDiscrete
+                                Me.m_PrintOutResultDicrete(m).DiscreteConc = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
+                                Me.m_PrintOutResultDicrete(m).DiscreteConc = Math.Round(Me.m_PrintOutResultDicrete(m).DiscreteConc / m_StaticDouble, 7)
 
-                            Me.m_PrintOutResultDicrete(m).Discretedist = StringHandle.GetString(objFile, 1)
-                            m = m + 1
-                            Presult2 = True
-                        Else
-                            EndSearch = False
-                            CompareValue = False
-                            Free = 0
+                                Me.m_PrintOutResultDicrete(m).Discretedist = Convert.ToDouble(StringHandle.GetString(objFile, 1), CultureInfo.InvariantCulture)
+                                m = m + 1
+                                Presult2 = True
+                            Else
+                                EndSearch = False
+                                CompareValue = False
+                                Free = 0
+                            End If
                         End If
                     End If
-                End If
-            End While
-            FileClose(1)
+                End While
+            Finally
+                FileClose(1)
+            End Try
         End If
     End Sub
 
@@ -267,73 +273,76 @@ Namespace ScreenView
          My.Application.Info.DirectoryPath + "\Models\SCREEN.OUT") Then
             'Open the file For input.
             FileOpen(1, filename, OpenMode.Input)
-            While (Not EOF(1))
-                objFile = LineInput(1)
-                objFileTemp = ""
-                If objFile = resultString Then
-                    CompareValue = True
-                Else
-                    If CompareValue = True Then Free = Free + 1
-                    ' The sixth line after the header both sets Datasize, which bounds the field
-                    ' loop below, and is the first row parsed.
-                    If Free = 6 Then    '这里考虑的顺序问题
-                        EndSearch = True
-                        Datasize = StringHandle.GetStringNumber(objFile)
-                    End If
+            Try
+                While (Not EOF(1))
+                    objFile = LineInput(1)
+                    objFileTemp = ""
+                    If objFile = resultString Then
+                        CompareValue = True
+                    Else
+                        If CompareValue = True Then Free = Free + 1
+                        ' The sixth line after the header both sets Datasize, which bounds the field
+                        ' loop below, and is the first row parsed.
+                        If Free = 6 Then    '这里考虑的顺序问题
+                            EndSearch = True
+                            Datasize = StringHandle.GetStringNumber(objFile)
+                        End If
 
-                    If EndSearch = True Then
-                        ' Summary rows end at a line of three characters or fewer.
-                        If objFile.Length > 3 Then
+                        If EndSearch = True Then
+                            ' Summary rows end at a line of three characters or fewer.
+                            If objFile.Length > 3 Then
 
-                            ' The asterisk rule line also ends the table.
-                            If objFile <> NoStandResult Then
-                                ReDim Preserve Me.m_PrintOutResultMax(m)
-                                Me.m_PrintOutResultMax(m) = New PrintResultMax
-                                ' Fields that pass the letter test are joined into the name. The
-                                ' first field that fails gives the index of the concentration,
-                                ' with distance and height in the next two fields.
-                                For i = 1 To Datasize
-                                    If StringHandle.GetString(objFile, i).Substring(0, i) >= "A" And StringHandle.GetString(objFile, 1).Substring(0, 1) <= "Z" Then
-                                        objFileTemp = objFileTemp + StringHandle.GetString(objFile, i) + " "
-                                    Else
-                                        m_PrintOutResultMaxDis = i
-                                        Exit For
+                                ' The asterisk rule line also ends the table.
+                                If objFile <> NoStandResult Then
+                                    ReDim Preserve Me.m_PrintOutResultMax(m)
+                                    Me.m_PrintOutResultMax(m) = New PrintResultMax
+                                    ' Fields that pass the letter test are joined into the name. The
+                                    ' first field that fails gives the index of the concentration,
+                                    ' with distance and height in the next two fields.
+                                    For i = 1 To Datasize
+                                        If StringHandle.GetString(objFile, i).Substring(0, 1) >= "A" And StringHandle.GetString(objFile, i).Substring(0, 1) <= "Z" Then
+                                            objFileTemp = objFileTemp + StringHandle.GetString(objFile, i) + " "
+                                        Else
+                                            m_PrintOutResultMaxDis = i
+                                            Exit For
+                                        End If
+                                    Next
+                                    Me.m_PrintOutResultMax(m).StrName = objFileTemp.Trim
+                                    Me.m_PrintOutResultMax(m).MaxConc = Convert.ToDouble(StringHandle.GetString(objFile, m_PrintOutResultMaxDis), CultureInfo.InvariantCulture)
+                                    Me.m_PrintOutResultMax(m).MaxConc = Math.Round(Me.m_PrintOutResultMax(m).MaxConc / m_StaticDouble, 7)
+                                    Me.m_PrintOutResultMax(m).MaxDist = Convert.ToDouble(StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 1), CultureInfo.InvariantCulture)
+                                    Me.m_PrintOutResultMax(m).MaxHight = StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 2)
+
+                                    ' The strict comparison keeps the first row on a tie. Because the
+                                    ' maximum starts at 0, a row with zero or negative concentration
+                                    ' never replaces it.
+                                    If Me.m_PrintOutMaxConc < Me.m_PrintOutResultMax(m).MaxConc Then
+                                        Me.m_PrintOutMaxConc = Me.m_PrintOutResultMax(m).MaxConc
+                                        Me.m_PrintOutMaxDistance = Me.m_PrintOutResultMax(m).MaxDist
                                     End If
-                                Next
-                                Me.m_PrintOutResultMax(m).StrName = objFileTemp.Trim
-                                Me.m_PrintOutResultMax(m).MaxConc = StringHandle.GetString(objFile, m_PrintOutResultMaxDis)
-                                Me.m_PrintOutResultMax(m).MaxConc = Math.Round(Me.m_PrintOutResultMax(m).MaxConc / m_StaticDouble, 7)
-                                Me.m_PrintOutResultMax(m).MaxDist = StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 1)
-                                Me.m_PrintOutResultMax(m).MaxHight = StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 2)
-
-                                ' The strict comparison keeps the first row on a tie. Because the
-                                ' maximum starts at 0, a row with zero or negative concentration
-                                ' never replaces it.
-                                If Me.m_PrintOutMaxConc < Me.m_PrintOutResultMax(m).MaxConc Then
-                                    Me.m_PrintOutMaxConc = Me.m_PrintOutResultMax(m).MaxConc
-                                    Me.m_PrintOutMaxDistance = Me.m_PrintOutResultMax(m).MaxDist
-                                End If
-                                ' The line after each result row is read and dropped, so it is
-                                ' never parsed as a row.
-                                If Not EOF(1) Then
-                                    MaxValueString = LineInput(1)
+                                    ' The line after each result row is read and dropped, so it is
+                                    ' never parsed as a row.
+                                    If Not EOF(1) Then
+                                        MaxValueString = LineInput(1)
+                                    End If
+                                    m = m + 1
+                                    Presult3 = True
+                                Else
+                                    EndSearch = False
+                                    CompareValue = False
+                                    Free = 0
                                 End If
                             Else
                                 EndSearch = False
                                 CompareValue = False
                                 Free = 0
                             End If
-                            m = m + 1
-                            Presult3 = True
-                        Else
-                            EndSearch = False
-                            CompareValue = False
-                            Free = 0
                         End If
                     End If
-                End If
-            End While
-            FileClose(1)
+                End While
+            Finally
+                FileClose(1)
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -359,44 +368,46 @@ Namespace ScreenView
         If My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath + "\Models\SCREEN.OUT") Then
             'Open the file For input.
             FileOpen(1, filename, OpenMode.Input)
-            While (Not EOF(1))
-                objFile = LineInput(1)
-                If objFile = resultString Then
-                    CompareValue = True
-                Else
-                    If CompareValue = True Then Free = Free + 1
-                    If Free = 5 Then
-                        EndSearch = True
-                    End If
+            Try
+                While (Not EOF(1))
+                    objFile = LineInput(1)
+                    If objFile = resultString Then
+                        CompareValue = True
+                    Else
+                        If CompareValue = True Then Free = Free + 1
+                        If Free = 5 Then
+                            EndSearch = True
+                        End If
 
-                    If EndSearch = True Then
-                        If objFile.Length > 2 Then
-                            If StringHandle.GetString(objFile, 1).Length <> 8 Then
-                                ReDim Preserve Me.m_PrintOutResultComplex(m)
-                                Me.m_PrintOutResultComplex(m) = New PrintResultComplex
+                        If EndSearch = True Then
+                            If objFile.Length > 2 Then
+                                If StringHandle.GetString(objFile, 1).Length <> 8 Then
+                                    ReDim Preserve Me.m_PrintOutResultComplex(m)
+                                    Me.m_PrintOutResultComplex(m) = New PrintResultComplex
 
-                                ' Field 3 holds the concentration and field 2 the distance; field
-                                ' 1 is not stored.
-                                Me.m_PrintOutResultComplex(m).ComplexConc = StringHandle.GetString(objFile, 3)
-                                Me.m_PrintOutResultComplex(m).ComplexConc = Math.Round(Me.m_PrintOutResultComplex(m).ComplexConc / m_StaticDouble, 7)
-                                Me.m_PrintOutResultComplex(m).ComplexDist = StringHandle.GetString(objFile, 2)
-                                m = m + 1
-                                Presult4 = True
+                                    ' Field 3 holds the concentration and field 2 the distance; field
+                                    ' 1 is not stored.
+                                    Me.m_PrintOutResultComplex(m).ComplexConc = Convert.ToDouble(StringHandle.GetString(objFile, 3), CultureInfo.InvariantCulture)
+                                    Me.m_PrintOutResultComplex(m).ComplexConc = Math.Round(Me.m_PrintOutResultComplex(m).ComplexConc / m_StaticDouble, 7)
+                                    Me.m_PrintOutResultComplex(m).ComplexDist = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
+                                    m = m + 1
+                                    Presult4 = True
+                                Else
+                                    EndSearch = False
+                                    CompareValue = False
+                                    Free = 0
+                                End If
                             Else
                                 EndSearch = False
                                 CompareValue = False
                                 Free = 0
                             End If
-                        Else
-                            EndSearch = False
-                            CompareValue = False
-                            Free = 0
                         End If
                     End If
-                End If
-            End While
-
-            FileClose(1)
+                End While
+            Finally
+                FileClose(1)
+            End Try
         End If
     End Sub
 End Class
@@ -483,11 +494,9 @@ End Class
         ' Option 1 means kg/h. Dividing by 3.6 gives g/s, since 1 kg/h is 1000 g over 3600 s; for
         ' example, 36 kg/h is written as 10.
         If ComboxUnitOption = 1 Then
-            ' The numbers become text in the current culture's format, so the decimal separator
-            ' follows that culture.
-            TmpSreenVolume = EmissRate / 3.6 & vbNewLine & SReleHigh & vbNewLine & IniLatDime & vbNewLine & IniVerDime & vbNewLine & RecepHigh & vbNewLine
+            TmpSreenVolume = (EmissRate / 3.6).ToString(CultureInfo.InvariantCulture) & vbNewLine & SReleHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniLatDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniVerDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & RecepHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine
         Else
-            TmpSreenVolume = EmissRate & vbNewLine & SReleHigh & vbNewLine & IniLatDime & vbNewLine & IniVerDime & vbNewLine & RecepHigh & vbNewLine
+            TmpSreenVolume = EmissRate.ToString(CultureInfo.InvariantCulture) & vbNewLine & SReleHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniLatDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniVerDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & RecepHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine
         End If
         Return TmpSreenVolume
     End Function
