@@ -10,7 +10,7 @@ Public Class Form1
     ''' Only the drive letter of Program Files is used, so "C:\Program Files" gives "C:\Nexon\..."
     ''' and not a folder inside Program Files.
     ''' </summary>
-    Dim Default_Test As String = My.Computer.FileSystem.SpecialDirectories.ProgramFiles(0) & ":\Nexon\Hoeroes-Test"
+    Dim Default_Test As String = My.Computer.FileSystem.SpecialDirectories.ProgramFiles(0) & ":\Nexon\Heroes-Test"
     Dim Default_Sever As String = My.Computer.FileSystem.SpecialDirectories.ProgramFiles(0) & ":\Nexon\Heroes\ko-KR"
 
     Dim Text_Bo As Boolean = True
