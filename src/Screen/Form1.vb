@@ -13,7 +13,7 @@ Public Class Form1
     Dim Default_Test As String = My.Computer.FileSystem.SpecialDirectories.ProgramFiles(0) & ":\Nexon\Heroes-Test"
     Dim Default_Sever As String = My.Computer.FileSystem.SpecialDirectories.ProgramFiles(0) & ":\Nexon\Heroes\ko-KR"
 
-    Dim Text_Bo As Boolean = True
+    Dim Test_Bo As Boolean = True
     Dim Sever_Bo As Boolean = True
 
 #Region "Load"
@@ -90,7 +90,7 @@ Public Class Form1
         Else
             TEST_Windowed.Enabled = False
             TEST_Windowed.Text = "클라이언트가 설치되지 않았습니다."
-            Text_Bo = False
+            Test_Bo = False
         End If
         If t Then
             Sever_Windowed.Enabled = False
@@ -100,10 +100,10 @@ Public Class Form1
         If s Then
             TEST_Windowed.Enabled = False
             TEST_Windowed.Text = "설정파일을 로드하지 못했습니다."
-            Text_Bo = False
+            Test_Bo = False
         End If
 
-        If Not Sever_Bo And Not Text_Bo Then
+        If Not Sever_Bo And Not Test_Bo Then
             Dl_Ad.Enabled = False
         End If
     End Sub
@@ -223,11 +223,11 @@ Public Class Form1
             MsgBox("정식 서버의 광고를 삭제하였습니다.", MsgBoxStyle.Information)
         ElseIf Bool_T Then
             MsgBox("테스트 서버의 광고를 삭제하였습니다.", MsgBoxStyle.Information)
-        ElseIf Not Bool_S And Not Bool_T And Not SSd And Text_Bo And Sever_Bo Then
+        ElseIf Not Bool_S And Not Bool_T And Not SSd And Test_Bo And Sever_Bo Then
             MsgBox("정식 서버와 테스트 서버에서 광고가 이미 삭제된 상태입니다.", MsgBoxStyle.Information)
-        ElseIf Not Bool_S And Not Bool_T And Not SSd And Not Text_Bo And Sever_Bo Then
+        ElseIf Not Bool_S And Not Bool_T And Not SSd And Not Test_Bo And Sever_Bo Then
             MsgBox("정식 서버에서 광고가 이미 삭제된 상태입니다.", MsgBoxStyle.Information)
-        ElseIf Not Bool_S And Not Bool_T And Not SSd And Text_Bo And Not Sever_Bo Then
+        ElseIf Not Bool_S And Not Bool_T And Not SSd And Test_Bo And Not Sever_Bo Then
             MsgBox("테스트 서버에서 광고가 이미 삭제된 상태입니다.", MsgBoxStyle.Information)
         End If
         Char_Name.Focus()
