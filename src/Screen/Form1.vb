@@ -196,38 +196,39 @@ Public Class Form1
     End Sub
 
     Private Sub Dl_Ad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Dl_Ad.Click
-        Dim SSd As Boolean
-        ' Bool_S and Bool_T stay True only for a file that existed and was deleted. A failed
-        ' delete clears its flag and sets SSd, so no "already deleted" message is shown.
-        Dim Bool_S As Boolean = My.Computer.FileSystem.FileExists(Sever_Di & "\MabinogiHeroesEndingFlash.exe")
-        Dim Bool_T As Boolean = My.Computer.FileSystem.FileExists(Test_Di & "\MabinogiHeroesEndingFlash.exe")
+        Dim Delete_Failed As Boolean
+        ' Sever_Deleted and Test_Deleted stay True only for a file that existed and was deleted. A
+        ' failed delete clears its flag and sets Delete_Failed, so no "already deleted" message is
+        ' shown.
+        Dim Sever_Deleted As Boolean = My.Computer.FileSystem.FileExists(Sever_Di & "\MabinogiHeroesEndingFlash.exe")
+        Dim Test_Deleted As Boolean = My.Computer.FileSystem.FileExists(Test_Di & "\MabinogiHeroesEndingFlash.exe")
         Try
-            If Bool_S Then My.Computer.FileSystem.DeleteFile(Sever_Di & "\MabinogiHeroesEndingFlash.exe")
+            If Sever_Deleted Then My.Computer.FileSystem.DeleteFile(Sever_Di & "\MabinogiHeroesEndingFlash.exe")
         Catch exs As Exception
             MsgBox("정식 서버의 광고를 삭제하는 과정에서 오류가 발생하였습니다.", MsgBoxStyle.Exclamation)
-            Bool_S = False
-            SSd = True
+            Sever_Deleted = False
+            Delete_Failed = True
         End Try
         Try
-            If Bool_T Then My.Computer.FileSystem.DeleteFile(Test_Di & "\MabinogiHeroesEndingFlash.exe")
+            If Test_Deleted Then My.Computer.FileSystem.DeleteFile(Test_Di & "\MabinogiHeroesEndingFlash.exe")
         Catch ext As Exception
             MsgBox("테스트 서버의 광고를 삭제하는 과정에서 오류가 발생하였습니다.", MsgBoxStyle.Exclamation)
-            Bool_T = False
-            SSd = True
+            Test_Deleted = False
+            Delete_Failed = True
         End Try
         ' If neither client passed loading and nothing was deleted, no branch matches and no
         ' message appears.
-        If Bool_S And Bool_T Then
+        If Sever_Deleted And Test_Deleted Then
             MsgBox("정식 서버와 테스트 서버의 광고를 삭제하였습니다.", MsgBoxStyle.Information)
-        ElseIf Bool_S Then
+        ElseIf Sever_Deleted Then
             MsgBox("정식 서버의 광고를 삭제하였습니다.", MsgBoxStyle.Information)
-        ElseIf Bool_T Then
+        ElseIf Test_Deleted Then
             MsgBox("테스트 서버의 광고를 삭제하였습니다.", MsgBoxStyle.Information)
-        ElseIf Not Bool_S And Not Bool_T And Not SSd And Test_Bo And Sever_Bo Then
+        ElseIf Not Sever_Deleted And Not Test_Deleted And Not Delete_Failed And Test_Bo And Sever_Bo Then
             MsgBox("정식 서버와 테스트 서버에서 광고가 이미 삭제된 상태입니다.", MsgBoxStyle.Information)
-        ElseIf Not Bool_S And Not Bool_T And Not SSd And Not Test_Bo And Sever_Bo Then
+        ElseIf Not Sever_Deleted And Not Test_Deleted And Not Delete_Failed And Not Test_Bo And Sever_Bo Then
             MsgBox("정식 서버에서 광고가 이미 삭제된 상태입니다.", MsgBoxStyle.Information)
-        ElseIf Not Bool_S And Not Bool_T And Not SSd And Test_Bo And Not Sever_Bo Then
+        ElseIf Not Sever_Deleted And Not Test_Deleted And Not Delete_Failed And Test_Bo And Not Sever_Bo Then
             MsgBox("테스트 서버에서 광고가 이미 삭제된 상태입니다.", MsgBoxStyle.Information)
         End If
         Char_Name.Focus()
