@@ -265,10 +265,6 @@ Public Class Form1
         End If
         SeverName = Quote + "프리미어 서버" + Quote
         Char_Nam = Char_Name.Text
-        ' Herz overwrites this 0 at once, so a plain name always ends with SeverBo 1.
-        Internet_Search.SeverBo = 0
-        GoTo Herz 'xe 서버 X but, 프리미어 서버
-Herz:
         Internet_Search.SeverBo = 1
 Hers:
         Char_Name.Focus()
