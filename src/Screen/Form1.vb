@@ -268,7 +268,7 @@ Public Class Form1
         Internet_Search.SeverBo = 1
 Hers:
         Char_Name.Focus()
-        Internet_Search.Chars_Name = RollingTic(Char_Nam)
+        Internet_Search.Chars_Name = EscapeName(Char_Nam)
         Internet_Search.Text = SeverName & "에서 캐릭터 " & Quote & Char_Nam & Quote & "을(를) 검색한 결과입니다."
         Internet_Search.Show()
 
@@ -279,27 +279,26 @@ Hers:
     ''' Only code units with exactly two hex digits (&amp;H10 to &amp;HFF) pass through unchanged.
     ''' All others become "%u" plus unpadded upper-case hex, e.g. 한 gives %uD55C.
     ''' </summary>
-    Private Function OneTicRealD(ByVal Int As String) As String
-        Dim Err As String
-        Err = Microsoft.VisualBasic.Hex(Microsoft.VisualBasic.AscW(Int))
-        If Err.Length = 2 Then
-            Return Int
+    Private Function EscapeChar(ByVal Letter As String) As String
+        Dim Code As String
+        Code = Microsoft.VisualBasic.Hex(Microsoft.VisualBasic.AscW(Letter))
+        If Code.Length = 2 Then
+            Return Letter
         Else
-            Return "%u" & Err 'Utf-16 영 ac00, 한 d55c, 완 c644
+            Return "%u" & Code 'Utf-16 영 ac00, 한 d55c, 완 c644
         End If
     End Function
 
     ''' <summary>
     ''' Escapes each character in order, and an empty name gives "". Example: "a한" gives "a%uD55C".
     ''' </summary>
-    Private Function RollingTic(ByVal Int As String)
-        Dim Dor, Err As Integer
-        Err = 0
-        RollingTic = ""
-Roll: If Err > Int.Length - 1 Then Exit Function
-        Dor = Err
-        RollingTic = RollingTic & OneTicRealD(Int(Dor))
-        Err = Err + 1
+    Private Function EscapeName(ByVal NameText As String)
+        Dim Index As Integer
+        Index = 0
+        EscapeName = ""
+Roll: If Index > NameText.Length - 1 Then Exit Function
+        EscapeName = EscapeName & EscapeChar(NameText(Index))
+        Index = Index + 1
         GoTo Roll
     End Function
 

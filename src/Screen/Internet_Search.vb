@@ -5,7 +5,7 @@ Public Class Internet_Search
     ''' </summary>
     Public SeverBo As Integer
     ''' <summary>
-    ''' The character name, already escaped by Form1.RollingTic.
+    ''' The character name, already escaped by Form1.EscapeName.
     ''' </summary>
     Public Chars_Name As String
 
