@@ -112,9 +112,8 @@ Public Class Form1
     ''' "ScreenWindowed" "1" gives 1. If the key is missing, IndexOf returns -1 and Remove throws,
     ''' and Form1_Load catches that.
     ''' </summary>
-    Private Function ReadSetting(ByVal LoadString As String, ByVal Chang As String) As String
-        Dim First As String = LoadString
-        ReadSetting = First.Remove(0, First.IndexOf(Chang))
+    Private Function ReadSetting(ByVal LoadString As String, ByVal Key As String) As String
+        ReadSetting = LoadString.Remove(0, LoadString.IndexOf(Key))
         ReadSetting = ReadSetting.Remove(0, ReadSetting.IndexOf(Quote) + 1)
         ReadSetting = ReadSetting.Remove(0, ReadSetting.IndexOf(Quote) + 1)
         ReadSetting = ReadSetting.Remove(ReadSetting.IndexOf(Quote))
@@ -122,26 +121,25 @@ Public Class Form1
 
     ''' <summary>
     ''' Replaces exactly one character after the value's opening quote, so the old value must be one
-    ''' character long. For "ScreenWindowed" "1" with ingO "0" the result is "ScreenWindowed" "0",
+    ''' character long. For "ScreenWindowed" "1" with Value "0" the result is "ScreenWindowed" "0",
     ''' and all other text is kept.
     ''' </summary>
-    Private Function SettingChange(ByVal LoadString As String, ByVal Chang As String, ByVal ingO As String) As Byte()
-        Dim First As String = LoadString
-        Dim second As String = First
-        second = second.Remove(0, second.IndexOf(Chang))
-        second = second.Remove(0, second.IndexOf(Quote) + 1)
-        second = second.Remove(0, second.IndexOf(Quote) + 1)
-        second = second.Remove(0, 1)
-        second = second.Insert(0, ingO)
+    Private Function SettingChange(ByVal LoadString As String, ByVal Key As String, ByVal Value As String) As Byte()
+        Dim Rest As String = LoadString
+        Rest = Rest.Remove(0, Rest.IndexOf(Key))
+        Rest = Rest.Remove(0, Rest.IndexOf(Quote) + 1)
+        Rest = Rest.Remove(0, Rest.IndexOf(Quote) + 1)
+        Rest = Rest.Remove(0, 1)
+        Rest = Rest.Insert(0, Value)
 
-        ' third ends on the value's opening quote, the same quote the Remove calls above cut
+        ' QuoteIndex ends on the value's opening quote, the same quote the Remove calls above cut
         ' through, so the prefix and the rest join with no gap or overlap.
-        Dim third As Integer = First.IndexOf(Chang)
-        third = First.IndexOf(Quote, third + 1)
-        third = First.IndexOf(Quote, third + 1)
+        Dim QuoteIndex As Integer = LoadString.IndexOf(Key)
+        QuoteIndex = LoadString.IndexOf(Quote, QuoteIndex + 1)
+        QuoteIndex = LoadString.IndexOf(Quote, QuoteIndex + 1)
         ' The text is encoded as ASCII, so any non-ASCII character in the file is written back as
         ' '?'.
-        SettingChange = System.Text.Encoding.ASCII.GetBytes(First.Remove(third + 1) & second)
+        SettingChange = System.Text.Encoding.ASCII.GetBytes(LoadString.Remove(QuoteIndex + 1) & Rest)
     End Function
     ''' <summary>
     ''' End stops the whole application at once, so any other open form closes with it.
