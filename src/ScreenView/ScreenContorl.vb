@@ -226,10 +226,6 @@ Public Class ScreenContorl
     ''' </summary>
     Public Function StrInput1()
         StrInput1 = ""
-        Dim StrInputArea As String = ""
-        Dim StrInputPoint As String = ""
-        Dim StrInputFlare As String = ""
-        Dim StrInputVolume As String = ""
         ' The piece order is the order the model reads its answers; moving a piece shifts every
         ' later answer.
         StrInput1 = Me.StrTitle() & Me.StrComboxCheck() & Me.DispCoe & vbCrLf & Me.PubOptionC.BuilDown & vbCrLf & Me.PubOptionC.BuildWash & Me.StrTrieetion & PubOptionC.StrCompleTerrain & Me.PubOptionC.SimpleTerrain & vbCrLf & PubOptionC.StrMeteorology & PubOptionC.StrAutomatedDistances & Me.PubOptionC.StrDiscrDistance & Me.PubOptionC.BuilWashAlgo() & PubOptionC.StFumCalcu & "N"
@@ -244,8 +240,7 @@ Public Class ScreenContorl
         If Me.SouceType = "A" Then
             ' Area input leaves out building and terrain answers and uses the wind-direction
             ' search answers instead.
-            StrInputArea = Me.StrTitle & AreaC.ToString() & Me.DispCoe & vbCrLf & Me.StrWindSearch & PubOptionC.StrMeteorology() & PubOptionC.StrAutomatedDistances() & PubOptionC.StrDiscrDistance & "N"
-            StrInput1 = StrInputArea
+            StrInput1 = Me.StrTitle & AreaC.ToString() & Me.DispCoe & vbCrLf & Me.StrWindSearch & PubOptionC.StrMeteorology() & PubOptionC.StrAutomatedDistances() & PubOptionC.StrDiscrDistance & "N"
         End If
 
         If Me.SouceType = "V" Then
