@@ -206,16 +206,16 @@ Public Class ScreenContorl
     ''' <summary>
     ''' Gives one line chosen by YNterrain; any value other than "N" or "Y" gives an empty string.
     ''' </summary>
-    Private Function StrTrieetion() As String
-        StrTrieetion = ""
+    Private Function StrTerrain() As String
+        StrTerrain = ""
         If Me.PubOptionC.YNterrain = "N" Then
-            StrTrieetion = PubOptionC.SimTerrain & vbCrLf
+            StrTerrain = PubOptionC.SimTerrain & vbCrLf
         End If
         If Me.PubOptionC.YNterrain = "Y" Then
-            StrTrieetion = Me.PubOptionC.ComTerrain & vbCrLf
+            StrTerrain = Me.PubOptionC.ComTerrain & vbCrLf
         End If
         If Me.PubOptionC.YNterrain = "Y" Then
-            StrTrieetion = Me.PubOptionC.ComSimTerrain & vbCrLf
+            StrTerrain = Me.PubOptionC.ComSimTerrain & vbCrLf
         End If
     End Function
 
@@ -228,7 +228,7 @@ Public Class ScreenContorl
         StrInput1 = ""
         ' The piece order is the order the model reads its answers; moving a piece shifts every
         ' later answer.
-        StrInput1 = Me.StrTitle() & Me.StrComboxCheck() & Me.DispCoe & vbCrLf & Me.PubOptionC.BuilDown & vbCrLf & Me.PubOptionC.BuildWash & Me.StrTrieetion & PubOptionC.StrCompleTerrain & Me.PubOptionC.SimpleTerrain & vbCrLf & PubOptionC.StrMeteorology & PubOptionC.StrAutomatedDistances & Me.PubOptionC.StrDiscrDistance & Me.PubOptionC.BuilWashAlgo() & PubOptionC.StFumCalcu & "N"
+        StrInput1 = Me.StrTitle() & Me.StrComboxCheck() & Me.DispCoe & vbCrLf & Me.PubOptionC.BuilDown & vbCrLf & Me.PubOptionC.BuildWash & Me.StrTerrain & PubOptionC.StrCompleTerrain & Me.PubOptionC.SimpleTerrain & vbCrLf & PubOptionC.StrMeteorology & PubOptionC.StrAutomatedDistances & Me.PubOptionC.StrDiscrDistance & Me.PubOptionC.BuilWashAlgo() & PubOptionC.StFumCalcu & "N"
 
         If Me.PubOptionC.ComTerrain = "Y" Then
             ' The complex-terrain text answers building downwash with a fixed "N" and adds two
