@@ -246,7 +246,7 @@ Public Class ScreenContorl
         If Me.SouceType = "V" Then
             ' Unlike the default and area texts, volume input ends with a line break after the
             ' closing "N".
-            StrInput1 = Me.StrTitle & VolumeC.OutputInpuitFilePram() & Me.DispCoe & vbCrLf & Me.PubOptionC.SimpleTerrain & vbCrLf & PubOptionC.StrMeteorology & PubOptionC.StrAutomatedDistances & PubOptionC.StrDiscrDistance & "N" & vbCrLf
+            StrInput1 = Me.StrTitle & VolumeC.VolumeInput() & Me.DispCoe & vbCrLf & Me.PubOptionC.SimpleTerrain & vbCrLf & PubOptionC.StrMeteorology & PubOptionC.StrAutomatedDistances & PubOptionC.StrDiscrDistance & "N" & vbCrLf
         End If
 
     End Function

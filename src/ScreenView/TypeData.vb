@@ -489,16 +489,16 @@ End Class
     ''' vertical size, receptor height, each ending with a newline. Changing the order changes which
     ''' value lands on which input line.
     ''' </summary>
-    Function OutputInpuitFilePram()
-        Dim TmpSreenVolume As String = ""
+    Function VolumeInput()
+        Dim VolumeText As String = ""
         ' Option 1 means kg/h. Dividing by 3.6 gives g/s, since 1 kg/h is 1000 g over 3600 s; for
         ' example, 36 kg/h is written as 10.
         If ComboxUnitOption = 1 Then
-            TmpSreenVolume = (EmissRate / 3.6).ToString(CultureInfo.InvariantCulture) & vbNewLine & SReleHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniLatDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniVerDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & RecepHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine
+            VolumeText = (EmissRate / 3.6).ToString(CultureInfo.InvariantCulture) & vbNewLine & SReleHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniLatDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniVerDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & RecepHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine
         Else
-            TmpSreenVolume = EmissRate.ToString(CultureInfo.InvariantCulture) & vbNewLine & SReleHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniLatDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniVerDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & RecepHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine
+            VolumeText = EmissRate.ToString(CultureInfo.InvariantCulture) & vbNewLine & SReleHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniLatDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & IniVerDime.ToString(CultureInfo.InvariantCulture) & vbNewLine & RecepHigh.ToString(CultureInfo.InvariantCulture) & vbNewLine
         End If
-        Return TmpSreenVolume
+        Return VolumeText
     End Function
 
 End Class
