@@ -1,6 +1,6 @@
 Namespace ScreenView
 ''' <summary>
-''' Area-source inputs. ToString writes five values, each followed by CRLF: rate, SReleHigh,
+''' Area-source inputs. AreaInput writes five values, each followed by CRLF: rate, SReleHigh,
 ''' LRectLeng, SRectLeng, RecepHigh. WindSearch and WindRelat are not written.
 ''' </summary>
 <Serializable()> _
@@ -92,7 +92,7 @@ Public Class Area
         End Set
     End Property
 
-    Public Function ToString()
+    Public Function AreaInput()
         Dim s As String = ""
         ' Option 1 spreads the rate over the rectangle. With the defaults this gives 1 / (100 *
         ' 200) = 0.00005.

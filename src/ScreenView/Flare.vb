@@ -1,6 +1,6 @@
 Namespace ScreenView
 ''' <summary>
-''' Flare inputs. ToString writes rate, Flarehigh, HeatRele and RecepHigh, each followed by CRLF,
+''' Flare inputs. FlarePower writes rate, Flarehigh, HeatRele and RecepHigh, each followed by CRLF,
 ''' with numbers formatted in the invariant culture.
 ''' </summary>
 <Serializable()> _
@@ -60,7 +60,7 @@ Public Class Flare
         End Set
     End Property
 
-    Public Function ToString()
+    Public Function FlarePower()
         Dim s As String = ""
         ' Only option 1 converts, so the default 20 becomes 20 / 3.6 ≈ 5.556. Every other value,
         ' including 2 (which Area treats differently), writes the rate as entered.

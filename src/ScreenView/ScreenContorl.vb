@@ -175,7 +175,7 @@ Public Class ScreenContorl
         StrComboxCheck = ""
 
         If Me.SouceType = "F" Then
-            StrComboxCheck = Me.FlareC.ToString()
+            StrComboxCheck = Me.FlareC.FlarePower()
         End If
 
         If Me.SouceType = "P" Then
@@ -240,7 +240,7 @@ Public Class ScreenContorl
         If Me.SouceType = "A" Then
             ' Area input leaves out building and terrain answers and uses the wind-direction
             ' search answers instead.
-            StrInput1 = Me.StrTitle & AreaC.ToString() & Me.DispCoe & vbCrLf & Me.StrWindSearch & PubOptionC.StrMeteorology() & PubOptionC.StrAutomatedDistances() & PubOptionC.StrDiscrDistance & "N"
+            StrInput1 = Me.StrTitle & AreaC.AreaInput() & Me.DispCoe & vbCrLf & Me.StrWindSearch & PubOptionC.StrMeteorology() & PubOptionC.StrAutomatedDistances() & PubOptionC.StrDiscrDistance & "N"
         End If
 
         If Me.SouceType = "V" Then
