@@ -12,10 +12,10 @@ Namespace ScreenView
     Private m_PrintOutMaxConc As Double
     Private m_PrintOutMaxDistance As Double
     ''' <summary>
-    ''' Every concentration read is divided by this and rounded to 7 decimals, e.g. 1234.5 becomes
-    ''' 1.2345.
+    ''' The report gives concentrations in UG/M**3. Every concentration read is divided by this and
+    ''' rounded to 7 decimals, e.g. 1234.5 becomes 1.2345.
     ''' </summary>
-    Const m_StaticDouble As Double = 1000
+    Const MicrogramsPerMilligram As Double = 1000
     Private m_Presult1 As Boolean = False
     Private m_Presult2 As Boolean = False
     Private m_Presult3 As Boolean = False
@@ -162,7 +162,7 @@ Namespace ScreenView
                                 Me.m_PrintOutResultAuto(m) = New PrintResultAutoDist
                                 ' Field 2 is taken as the concentration and field 1 as the distance.
                                 Me.m_PrintOutResultAuto(m).AutoConc = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
-                                Me.m_PrintOutResultAuto(m).AutoConc = Math.Round(Me.m_PrintOutResultAuto(m).AutoConc / m_StaticDouble, 7)
+                                Me.m_PrintOutResultAuto(m).AutoConc = Math.Round(Me.m_PrintOutResultAuto(m).AutoConc / MicrogramsPerMilligram, 7)
 
                                 Me.m_PrintOutResultAuto(m).AutoDist = Convert.ToDouble(StringHandle.GetString(objFile, 1), CultureInfo.InvariantCulture)
                                 m = m + 1
@@ -222,7 +222,7 @@ Namespace ScreenView
                                 ReDim Preserve Me.m_PrintOutResultDicrete(m)
                                 Me.m_PrintOutResultDicrete(m) = New PrintResultDiscrete
                                 Me.m_PrintOutResultDicrete(m).DiscreteConc = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
-                                Me.m_PrintOutResultDicrete(m).DiscreteConc = Math.Round(Me.m_PrintOutResultDicrete(m).DiscreteConc / m_StaticDouble, 7)
+                                Me.m_PrintOutResultDicrete(m).DiscreteConc = Math.Round(Me.m_PrintOutResultDicrete(m).DiscreteConc / MicrogramsPerMilligram, 7)
 
                                 Me.m_PrintOutResultDicrete(m).Discretedist = Convert.ToDouble(StringHandle.GetString(objFile, 1), CultureInfo.InvariantCulture)
                                 m = m + 1
@@ -309,7 +309,7 @@ Namespace ScreenView
                                     Next
                                     Me.m_PrintOutResultMax(m).StrName = objFileTemp.Trim
                                     Me.m_PrintOutResultMax(m).MaxConc = Convert.ToDouble(StringHandle.GetString(objFile, m_PrintOutResultMaxDis), CultureInfo.InvariantCulture)
-                                    Me.m_PrintOutResultMax(m).MaxConc = Math.Round(Me.m_PrintOutResultMax(m).MaxConc / m_StaticDouble, 7)
+                                    Me.m_PrintOutResultMax(m).MaxConc = Math.Round(Me.m_PrintOutResultMax(m).MaxConc / MicrogramsPerMilligram, 7)
                                     Me.m_PrintOutResultMax(m).MaxDist = Convert.ToDouble(StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 1), CultureInfo.InvariantCulture)
                                     Me.m_PrintOutResultMax(m).MaxHight = StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 2)
 
@@ -388,7 +388,7 @@ Namespace ScreenView
                                     ' Field 3 holds the concentration and field 2 the distance; field
                                     ' 1 is not stored.
                                     Me.m_PrintOutResultComplex(m).ComplexConc = Convert.ToDouble(StringHandle.GetString(objFile, 3), CultureInfo.InvariantCulture)
-                                    Me.m_PrintOutResultComplex(m).ComplexConc = Math.Round(Me.m_PrintOutResultComplex(m).ComplexConc / m_StaticDouble, 7)
+                                    Me.m_PrintOutResultComplex(m).ComplexConc = Math.Round(Me.m_PrintOutResultComplex(m).ComplexConc / MicrogramsPerMilligram, 7)
                                     Me.m_PrintOutResultComplex(m).ComplexDist = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
                                     m = m + 1
                                     Presult4 = True
