@@ -123,7 +123,7 @@ Namespace ScreenView
     ''' </summary>
     Sub AutoMatedShowResult()
 
-        Dim objFile As String
+        Dim ReportLine As String
         Dim CompareValue As Boolean
         Dim EndSearch As Boolean
 
@@ -142,9 +142,9 @@ Namespace ScreenView
             FileOpen(1, filename, OpenMode.Input)
             Try
                 While (Not EOF(1))
-                    objFile = LineInput(1)
+                    ReportLine = LineInput(1)
                     ' The header must match the whole line exactly, leading space included.
-                    If objFile = resultString Then
+                    If ReportLine = resultString Then
                         CompareValue = True
                     Else
                         ' Free counts lines since the header and keeps growing through the data rows,
@@ -155,16 +155,16 @@ Namespace ScreenView
                         End If
 
                         If EndSearch = True Then
-                            If objFile.Length > 2 Then
+                            If ReportLine.Length > 2 Then
                                 ' Grows the array one slot per row. m restarts at 0 on each call, so
                                 ' the first row found cuts the array back to the rows of this read.
                                 ReDim Preserve Me.m_PrintOutResultAuto(m)
                                 Me.m_PrintOutResultAuto(m) = New PrintResultAutoDist
                                 ' Field 2 is taken as the concentration and field 1 as the distance.
-                                Me.m_PrintOutResultAuto(m).AutoConc = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
+                                Me.m_PrintOutResultAuto(m).AutoConc = Convert.ToDouble(StringHandle.GetString(ReportLine, 2), CultureInfo.InvariantCulture)
                                 Me.m_PrintOutResultAuto(m).AutoConc = Math.Round(Me.m_PrintOutResultAuto(m).AutoConc / MicrogramsPerMilligram, 7)
 
-                                Me.m_PrintOutResultAuto(m).AutoDist = Convert.ToDouble(StringHandle.GetString(objFile, 1), CultureInfo.InvariantCulture)
+                                Me.m_PrintOutResultAuto(m).AutoDist = Convert.ToDouble(StringHandle.GetString(ReportLine, 1), CultureInfo.InvariantCulture)
                                 m = m + 1
                                 Presult1 = True
                             Else
@@ -189,7 +189,7 @@ Namespace ScreenView
     ''' at a line of two characters or fewer.
     ''' </summary>
     Sub DiscreteShowResult()
-        Dim objFile As String
+        Dim ReportLine As String
         Dim CompareValue As Boolean
         Dim EndSearch As Boolean
 
@@ -208,8 +208,8 @@ Namespace ScreenView
             FileOpen(1, filename, OpenMode.Input)
             Try
                 While (Not EOF(1))
-                    objFile = LineInput(1)
-                    If objFile = resultString Then
+                    ReportLine = LineInput(1)
+                    If ReportLine = resultString Then
                         CompareValue = True
                     Else
                         If CompareValue = True Then Free = Free + 1
@@ -218,13 +218,13 @@ Namespace ScreenView
                         End If
 
                         If EndSearch = True Then
-                            If objFile.Length > 2 Then
+                            If ReportLine.Length > 2 Then
                                 ReDim Preserve Me.m_PrintOutResultDicrete(m)
                                 Me.m_PrintOutResultDicrete(m) = New PrintResultDiscrete
-                                Me.m_PrintOutResultDicrete(m).DiscreteConc = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
+                                Me.m_PrintOutResultDicrete(m).DiscreteConc = Convert.ToDouble(StringHandle.GetString(ReportLine, 2), CultureInfo.InvariantCulture)
                                 Me.m_PrintOutResultDicrete(m).DiscreteConc = Math.Round(Me.m_PrintOutResultDicrete(m).DiscreteConc / MicrogramsPerMilligram, 7)
 
-                                Me.m_PrintOutResultDicrete(m).Discretedist = Convert.ToDouble(StringHandle.GetString(objFile, 1), CultureInfo.InvariantCulture)
+                                Me.m_PrintOutResultDicrete(m).Discretedist = Convert.ToDouble(StringHandle.GetString(ReportLine, 1), CultureInfo.InvariantCulture)
                                 m = m + 1
                                 Presult2 = True
                             Else
@@ -246,8 +246,8 @@ Namespace ScreenView
     ''' PrintOutMaxConc and PrintOutMaxDistance.
     ''' </summary>
     Sub MaxValuesShowResult()
-        Dim objFile As String
-        Dim objFileTemp As String
+        Dim ReportLine As String
+        Dim ProcedureName As String
         Dim i As Integer
         Dim CompareValue As Boolean
         Dim EndSearch As Boolean
@@ -256,10 +256,9 @@ Namespace ScreenView
         Dim m As Integer = 0
 
         Dim Free As Integer
-        Dim MaxValueString As String
         Dim NoStandResult As String = " ***************************************************"
         Dim Datasize As Integer = 0
-        Dim m_PrintOutResultMaxDis As Integer = 0
+        Dim ConcIndex As Integer = 0
 
         CompareValue = False
         EndSearch = False
@@ -275,9 +274,9 @@ Namespace ScreenView
             FileOpen(1, filename, OpenMode.Input)
             Try
                 While (Not EOF(1))
-                    objFile = LineInput(1)
-                    objFileTemp = ""
-                    If objFile = resultString Then
+                    ReportLine = LineInput(1)
+                    ProcedureName = ""
+                    If ReportLine = resultString Then
                         CompareValue = True
                     Else
                         If CompareValue = True Then Free = Free + 1
@@ -285,33 +284,33 @@ Namespace ScreenView
                         ' loop below, and is the first row parsed.
                         If Free = 6 Then    '这里考虑的顺序问题
                             EndSearch = True
-                            Datasize = StringHandle.GetStringNumber(objFile)
+                            Datasize = StringHandle.GetStringNumber(ReportLine)
                         End If
 
                         If EndSearch = True Then
                             ' Summary rows end at a line of three characters or fewer.
-                            If objFile.Length > 3 Then
+                            If ReportLine.Length > 3 Then
 
                                 ' The asterisk rule line also ends the table.
-                                If objFile <> NoStandResult Then
+                                If ReportLine <> NoStandResult Then
                                     ReDim Preserve Me.m_PrintOutResultMax(m)
                                     Me.m_PrintOutResultMax(m) = New PrintResultMax
                                     ' Fields that pass the letter test are joined into the name. The
                                     ' first field that fails gives the index of the concentration,
                                     ' with distance and height in the next two fields.
                                     For i = 1 To Datasize
-                                        If StringHandle.GetString(objFile, i).Substring(0, 1) >= "A" And StringHandle.GetString(objFile, i).Substring(0, 1) <= "Z" Then
-                                            objFileTemp = objFileTemp + StringHandle.GetString(objFile, i) + " "
+                                        If StringHandle.GetString(ReportLine, i).Substring(0, 1) >= "A" And StringHandle.GetString(ReportLine, i).Substring(0, 1) <= "Z" Then
+                                            ProcedureName = ProcedureName + StringHandle.GetString(ReportLine, i) + " "
                                         Else
-                                            m_PrintOutResultMaxDis = i
+                                            ConcIndex = i
                                             Exit For
                                         End If
                                     Next
-                                    Me.m_PrintOutResultMax(m).StrName = objFileTemp.Trim
-                                    Me.m_PrintOutResultMax(m).MaxConc = Convert.ToDouble(StringHandle.GetString(objFile, m_PrintOutResultMaxDis), CultureInfo.InvariantCulture)
+                                    Me.m_PrintOutResultMax(m).StrName = ProcedureName.Trim
+                                    Me.m_PrintOutResultMax(m).MaxConc = Convert.ToDouble(StringHandle.GetString(ReportLine, ConcIndex), CultureInfo.InvariantCulture)
                                     Me.m_PrintOutResultMax(m).MaxConc = Math.Round(Me.m_PrintOutResultMax(m).MaxConc / MicrogramsPerMilligram, 7)
-                                    Me.m_PrintOutResultMax(m).MaxDist = Convert.ToDouble(StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 1), CultureInfo.InvariantCulture)
-                                    Me.m_PrintOutResultMax(m).MaxHight = StringHandle.GetString(objFile, m_PrintOutResultMaxDis + 2)
+                                    Me.m_PrintOutResultMax(m).MaxDist = Convert.ToDouble(StringHandle.GetString(ReportLine, ConcIndex + 1), CultureInfo.InvariantCulture)
+                                    Me.m_PrintOutResultMax(m).MaxHight = StringHandle.GetString(ReportLine, ConcIndex + 2)
 
                                     ' The strict comparison keeps the first row on a tie. Because the
                                     ' maximum starts at 0, a row with zero or negative concentration
@@ -323,7 +322,7 @@ Namespace ScreenView
                                     ' The line after each result row is read and dropped, so it is
                                     ' never parsed as a row.
                                     If Not EOF(1) Then
-                                        MaxValueString = LineInput(1)
+                                        LineInput(1)
                                     End If
                                     m = m + 1
                                     Presult3 = True
@@ -351,7 +350,7 @@ Namespace ScreenView
     ''' fewer.
     ''' </summary>
     Sub ComplexShowResult()
-        Dim objFile As String
+        Dim ReportLine As String
         Dim CompareValue As Boolean
         Dim EndSearch As Boolean
 
@@ -370,8 +369,8 @@ Namespace ScreenView
             FileOpen(1, filename, OpenMode.Input)
             Try
                 While (Not EOF(1))
-                    objFile = LineInput(1)
-                    If objFile = resultString Then
+                    ReportLine = LineInput(1)
+                    If ReportLine = resultString Then
                         CompareValue = True
                     Else
                         If CompareValue = True Then Free = Free + 1
@@ -380,16 +379,16 @@ Namespace ScreenView
                         End If
 
                         If EndSearch = True Then
-                            If objFile.Length > 2 Then
-                                If StringHandle.GetString(objFile, 1).Length <> 8 Then
+                            If ReportLine.Length > 2 Then
+                                If StringHandle.GetString(ReportLine, 1).Length <> 8 Then
                                     ReDim Preserve Me.m_PrintOutResultComplex(m)
                                     Me.m_PrintOutResultComplex(m) = New PrintResultComplex
 
                                     ' Field 3 holds the concentration and field 2 the distance; field
                                     ' 1 is not stored.
-                                    Me.m_PrintOutResultComplex(m).ComplexConc = Convert.ToDouble(StringHandle.GetString(objFile, 3), CultureInfo.InvariantCulture)
+                                    Me.m_PrintOutResultComplex(m).ComplexConc = Convert.ToDouble(StringHandle.GetString(ReportLine, 3), CultureInfo.InvariantCulture)
                                     Me.m_PrintOutResultComplex(m).ComplexConc = Math.Round(Me.m_PrintOutResultComplex(m).ComplexConc / MicrogramsPerMilligram, 7)
-                                    Me.m_PrintOutResultComplex(m).ComplexDist = Convert.ToDouble(StringHandle.GetString(objFile, 2), CultureInfo.InvariantCulture)
+                                    Me.m_PrintOutResultComplex(m).ComplexDist = Convert.ToDouble(StringHandle.GetString(ReportLine, 2), CultureInfo.InvariantCulture)
                                     m = m + 1
                                     Presult4 = True
                                 Else
