@@ -125,7 +125,7 @@ Namespace ScreenView
 
         Dim ReportLine As String
         Dim CompareValue As Boolean
-        Dim EndSearch As Boolean
+        Dim InTable As Boolean
 
         Dim resultString As String = " *** SCREEN AUTOMATED DISTANCES ***"
         Dim m As Integer = 0
@@ -133,7 +133,7 @@ Namespace ScreenView
         Dim Free As Integer
 
         CompareValue = False
-        EndSearch = False
+        InTable = False
         m = 0 'm 用于输出数值
         Free = 0 'defines the counter
         If My.Computer.FileSystem.FileExists( _
@@ -148,13 +148,13 @@ Namespace ScreenView
                         CompareValue = True
                     Else
                         ' Free counts lines since the header and keeps growing through the data rows,
-                        ' but EndSearch stays set until a short line clears it.
+                        ' but InTable stays set until a short line clears it.
                         If CompareValue = True Then Free = Free + 1
                         If Free = 8 Then
-                            EndSearch = True
+                            InTable = True
                         End If
 
-                        If EndSearch = True Then
+                        If InTable = True Then
                             If ReportLine.Length > 2 Then
                                 ' Grows the array one slot per row. m restarts at 0 on each call, so
                                 ' the first row found cuts the array back to the rows of this read.
@@ -170,7 +170,7 @@ Namespace ScreenView
                             Else
                                 ' A blank or near-blank line ends the table; clearing all three states
                                 ' makes the loop wait for the next header.
-                                EndSearch = False
+                                InTable = False
                                 CompareValue = False
                                 Free = 0
                             End If
@@ -191,7 +191,7 @@ Namespace ScreenView
     Sub DiscreteShowResult()
         Dim ReportLine As String
         Dim CompareValue As Boolean
-        Dim EndSearch As Boolean
+        Dim InTable As Boolean
 
         Dim resultString As String = " *** SCREEN DISCRETE DISTANCES ***"
         Dim m As Integer = 0
@@ -199,7 +199,7 @@ Namespace ScreenView
         Dim Free As Integer
 
         CompareValue = False
-        EndSearch = False
+        InTable = False
         m = 0 'm 用于输出数值
         Free = 0 'defines the counter
         If My.Computer.FileSystem.FileExists( _
@@ -214,10 +214,10 @@ Namespace ScreenView
                     Else
                         If CompareValue = True Then Free = Free + 1
                         If Free = 8 Then
-                            EndSearch = True
+                            InTable = True
                         End If
 
-                        If EndSearch = True Then
+                        If InTable = True Then
                             If ReportLine.Length > 2 Then
                                 ReDim Preserve Me.m_PrintOutResultDicrete(m)
                                 Me.m_PrintOutResultDicrete(m) = New PrintResultDiscrete
@@ -228,7 +228,7 @@ Namespace ScreenView
                                 m = m + 1
                                 Presult2 = True
                             Else
-                                EndSearch = False
+                                InTable = False
                                 CompareValue = False
                                 Free = 0
                             End If
@@ -250,7 +250,7 @@ Namespace ScreenView
         Dim ProcedureName As String
         Dim i As Integer
         Dim CompareValue As Boolean
-        Dim EndSearch As Boolean
+        Dim InTable As Boolean
 
         Dim resultString As String = "      *** SUMMARY OF SCREEN MODEL RESULTS ***"
         Dim m As Integer = 0
@@ -261,7 +261,7 @@ Namespace ScreenView
         Dim ConcIndex As Integer = 0
 
         CompareValue = False
-        EndSearch = False
+        InTable = False
         m = 0 'm 用于输出数值,显示最大浓度
         Free = 0 'defines the counter
         ' Reset so that a read with no rows leaves zero rather than an earlier result.
@@ -283,11 +283,11 @@ Namespace ScreenView
                         ' The sixth line after the header both sets Datasize, which bounds the field
                         ' loop below, and is the first row parsed.
                         If Free = 6 Then    '这里考虑的顺序问题
-                            EndSearch = True
+                            InTable = True
                             Datasize = StringHandle.GetStringNumber(ReportLine)
                         End If
 
-                        If EndSearch = True Then
+                        If InTable = True Then
                             ' Summary rows end at a line of three characters or fewer.
                             If ReportLine.Length > 3 Then
 
@@ -327,12 +327,12 @@ Namespace ScreenView
                                     m = m + 1
                                     Presult3 = True
                                 Else
-                                    EndSearch = False
+                                    InTable = False
                                     CompareValue = False
                                     Free = 0
                                 End If
                             Else
-                                EndSearch = False
+                                InTable = False
                                 CompareValue = False
                                 Free = 0
                             End If
@@ -352,7 +352,7 @@ Namespace ScreenView
     Sub ComplexShowResult()
         Dim ReportLine As String
         Dim CompareValue As Boolean
-        Dim EndSearch As Boolean
+        Dim InTable As Boolean
 
         Dim resultString As String = "                          *VALLEY 24-HR CALCS*   **SIMPLE TERRAIN 24-HR CALCS**"
         Dim m As Integer = 0
@@ -360,7 +360,7 @@ Namespace ScreenView
         Dim Free As Integer
 
         CompareValue = False
-        EndSearch = False
+        InTable = False
         m = 0 'm 用于输出数值
         Free = 0 'defines the counter
 
@@ -375,10 +375,10 @@ Namespace ScreenView
                     Else
                         If CompareValue = True Then Free = Free + 1
                         If Free = 5 Then
-                            EndSearch = True
+                            InTable = True
                         End If
 
-                        If EndSearch = True Then
+                        If InTable = True Then
                             If ReportLine.Length > 2 Then
                                 If StringHandle.GetString(ReportLine, 1).Length <> 8 Then
                                     ReDim Preserve Me.m_PrintOutResultComplex(m)
@@ -392,12 +392,12 @@ Namespace ScreenView
                                     m = m + 1
                                     Presult4 = True
                                 Else
-                                    EndSearch = False
+                                    InTable = False
                                     CompareValue = False
                                     Free = 0
                                 End If
                             Else
-                                EndSearch = False
+                                InTable = False
                                 CompareValue = False
                                 Free = 0
                             End If
